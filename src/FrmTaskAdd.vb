@@ -9,4 +9,20 @@ Public Class FrmTaskAdd
 
     End Sub
 
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        GetSearchResult()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the search result's record and page counts from its first page.
+    ''' </summary>
+    Friend Sub GetSearchResult()
+        SoUrl.Text = ItemContext.Text.Trim
+        Dim Url As String = Replace(Replace(SoUrl.Text, "http://", "https://"), "{page}", "1")
+        Dim S As New SumGetCls
+        Dim Html As String = S.GetHtmlCode(Url, "utf8", aspcookie, Url)
+        AllNum.Text = Val(Replace(S.GetContent(Html, "<span class=""search-count"">", "</span>", 0), ",", ""))
+        AllPage.Text = Val(S.GetContent(Html, "<span class=""total-page"">", "</span>", 0))
+    End Sub
+
 End Class

@@ -48,6 +48,8 @@ Partial Module Mod_Main
     Public DataNum As String            '数据条数
     Public T_IFDelAlibabaUrl As Boolean '是否删除带有www.alibaba.com/的数据
     Public T_IFReNum As Boolean         '是否获取失败的再次重新执行 
+    Public IFTry As Boolean             '调试模式：输出详细过程，日志不清空
+    Public aspcookie As String          '访问网站使用的Cookie
 
     ''' <summary>
     ''' A module's Sub New runs once, before any member here is first used. Startup is called before
@@ -56,6 +58,50 @@ Partial Module Mod_Main
     Sub New()
         dalvabexcom.Startup()
         old_acctor_mc()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the settings file beside the program (Config.xml) into the globals named as its
+    ''' elements.
+    ''' </summary>
+    Private Sub old_acctor_mc()
+        UserConfig_FilePath = Application.StartupPath & "\Config.xml"
+        SetupVer = Application.ProductVersion
+        Dim xmldoc As New Xml.XmlDocument()
+        xmldoc.XmlResolver = Nothing
+        xmldoc.Load(UserConfig_FilePath)
+        Dim C As Xml.XmlElement = xmldoc.Item("Config")
+        HttpTimeout = C.Item("HttpTimeout").InnerText
+        chkUseProxy = C.Item("chkUseProxy").InnerText
+        txtProxyAddress = C.Item("txtProxyAddress").InnerText
+        txtProxyPort = C.Item("txtProxyPort").InnerText
+        txtUserName = C.Item("txtUserName").InnerText
+        txtPassword = C.Item("txtPassword").InnerText
+        txtDomain = C.Item("txtDomain").InnerText
+        ReWebNum = C.Item("ReWebNum").InnerText
+        GetNum = C.Item("GetNum").InnerText
+        JianGeTime = C.Item("JianGeTime").InnerText
+        DataNum = C.Item("DataNum").InnerText
+        T_IFDelAlibabaUrl = C.Item("T_IFDelAlibabaUrl").InnerText
+        T_IFReNum = C.Item("T_IFReNum").InnerText
+        IFTry = C.Item("IFTry").InnerText
+    End Sub
+
+    ''' <summary>
+    ''' Rewrites the TaskState of a task file: 0 stopped, 1 running, 2 finished, 3 unreachable.
+    ''' </summary>
+    Public Sub EditTaskState(ByVal TaskFilePath As String, ByVal TaskState As Integer)
+        Try
+            Dim xmldoc As Xml.XmlDocument
+            xmldoc = New Xml.XmlDocument()
+            xmldoc.XmlResolver = Nothing
+            xmldoc.Load(TaskFilePath)
+            xmldoc.Item("Task").Item("TaskState").InnerText = TaskState
+            xmldoc.Save(TaskFilePath)
+            xmldoc = Nothing
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "非法操作", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 End Module

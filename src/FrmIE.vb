@@ -1,6 +1,8 @@
 Imports DalvaBexClassLibrary.ClassRegistry
 
-Public Class FrmWeb
+Public Class FrmIE
+
+    Public IFTaskTrue As Integer
 
     ''' <summary>
     ''' WebBrowser1 stays Nothing until InitializeComponent runs, so setup code goes after it.
