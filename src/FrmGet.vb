@@ -245,12 +245,13 @@ Public Class FrmGet
                 SearchTrue = False
                 Me.TextBox2.AppendText(vbCrLf & Str2)
                 Dim S As New SumGetCls
-                Dim HTMLurl As String = S.GetContent(Str2, "输入验证码....", vbCrLf, 0)
-                ' Opens FrmIE, with IFTaskTrue 3 and owned by FrmSetup, so the user can complete
-                ' the check in the browser before restarting the task.
+                Dim HTMLurl As String = S.GetContent(Str2, "....", vbCrLf, 0)
+                ' Opens FrmIE on that address, with IFTaskTrue 3 and owned by FrmSetup, so the user
+                ' can complete the check in the browser before restarting the task.
                 FrmIE.IFTaskTrue = 3
                 FrmIE.Owner = FrmSetup
                 FrmIE.Show()
+                FrmIE.WebBrowser1.Navigate(HTMLurl)
 
             ' Trial-limit case. Unlike the other cases it clears a long log without the IFTry
             ' test. It sets state 0 and icon 0 and puts the notice in FrmSetup's status bar.
@@ -576,7 +577,7 @@ Public Class FrmGet
         Dim JianGeJS As Integer
         ' The template's page-2 marker is replaced with the current page. With PageID 5, "…2.html"
         ' becomes "…5.html", "page=2" becomes "page=5" and "{page}" becomes "5". A URL ending in
-        ' "_2" has every "_2" replaced by "5". Replace changes every occurrence, not only the
+        ' "_2" has every "_2" replaced by "_5". Replace changes every occurrence, not only the
         ' last.
         If InStr(PageUrl, "2.html") > 0 Then
             S_PageUrl = Replace(PageUrl, "2.html", PageID & ".html")
@@ -585,7 +586,7 @@ Public Class FrmGet
         ElseIf InStr(PageUrl, "{page}") > 0 Then
             S_PageUrl = Replace(PageUrl, "{page}", PageID)
         ElseIf PageUrl.Substring(PageUrl.Length - 2, 2) = "_2" Then
-            S_PageUrl = Replace(PageUrl, "_2", PageID)
+            S_PageUrl = Replace(PageUrl, "_2", "_" & PageID)
         Else
             S_PageUrl = PageUrl
         End If
