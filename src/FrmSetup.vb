@@ -183,6 +183,8 @@ Public Class FrmSetup
         TabControl.TabPages.Add(Page)
         TabControl.SelectedTab = Page
         If Not VTrue Then TaskHash.Add(F.TaskFilePath, F)
+        ' The handle is made before Load starts the worker, which invokes back on it at once.
+        F.Handle.ToString()
         F.Show()
     End Sub
 

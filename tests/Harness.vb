@@ -51,8 +51,10 @@ Public Module Harness
     End Sub
 
     Private Function NewMain() As FrmSetup
-        For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If TypeOf Open Is FrmGet Then Open.Close()
+        For Each Open As FrmSetup In Application.OpenForms.OfType(Of FrmSetup).ToArray()
+            For Each Window As FrmGet In Open.TabControl.TabPages.Cast(Of TabPage).SelectMany(Function(P) P.Controls.OfType(Of FrmGet)).ToArray()
+                Window.Close()
+            Next
         Next
         Global.GetEnAlibaba.My.MyProject.Forms.FrmSetup = Nothing
         For Each Folder As String In {"Task", "Data"}
