@@ -105,8 +105,8 @@ Public Class FrmGet
     Private h, m, sec As Integer
     ''' <summary>
     ''' Elapsed time as "hh:mm:ss", rebuilt each second by TimerRun_Tick from h, m and sec. It is
-    ''' written back to the task as LossTime, and ReadXml seeds h, m and sec from that value on the
-    ''' next run.
+    ''' written back to the task as LossTime, and ReadXml seeds it, and h, m and sec, from that value
+    ''' on the next run.
     ''' </summary>
     Private DoTimes As String
     ''' <summary>
@@ -483,6 +483,7 @@ Public Class FrmGet
             XML_FinishNum = xmldoc.SelectSingleNode("Task/FinishNum").InnerText
             XML_Plan = xmldoc.SelectSingleNode("Task/Plan").InnerText
             XML_LossTime = xmldoc.SelectSingleNode("Task/LossTime").InnerText
+            DoTimes = XML_LossTime
             XML_ItemContext = xmldoc.SelectSingleNode("Task/ItemContext").InnerText
             XML_SoUrl = xmldoc.SelectSingleNode("Task/SoUrl").InnerText
             XML_IfGetCompanyInfo = xmldoc.SelectSingleNode("Task/IfGetCompanyInfo").InnerText
