@@ -42,6 +42,7 @@ Public Class CollectionTests
                  Assert.Equal({"4", "100%"}, {Item.SubItems(2).Text, Item.SubItems(3).Text})
                  Assert.Equal(2, Item.ImageIndex)
                  Assert.Equal({"4", "2", "3"}, {TaskValue(Item, "FinishNum"), TaskValue(Item, "PageNum"), TaskValue(Item, "InfoNum")})
+                 Assert.Matches("^\d\d:\d\d:\d\d$", TaskValue(Item, "LossTime"))
                  Assert.Contains("试用版,不保存数据", Window.TextBox1.Text)
                  Assert.Equal(0, Count(Item, "1"))
              End Sub)
