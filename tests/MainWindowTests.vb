@@ -159,7 +159,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub RegistrationAndAboutTellTheTrialAndTheVersion()
+    Public Sub RegistrationAboutAndTheMailFillerShowTheirWindows()
         OnUi(Sub(Main)
                  Dim Seen As New List(Of String)
                  OnModal(Sub(Box) Reply(Box, DialogResult.OK), Seen)
@@ -168,6 +168,8 @@ Public Class MainWindowTests
                  Main.关于软件ToolStripMenuItem.PerformClick()
                  Assert.Contains("未注册", Seen(0))
                  Assert.Contains(SetupVer, Seen(1))
+                 Main.邮箱填补器EToolStripMenuItem.PerformClick()
+                 Application.OpenForms.OfType(Of SearchEmail).Single().Close()
              End Sub)
     End Sub
 
