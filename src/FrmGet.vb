@@ -599,13 +599,14 @@ Public Class FrmGet
 
         Dim S As New SumGetCls
         ' The first fetch uses the shared cookie. If it returns nothing, a second fetch uses the
-        ' timeout and proxy settings. If both are empty, the run stops here without changing the
-        ' task state.
+        ' timeout and proxy settings. If both are empty, the run stops here through the
+        ' unreachable case.
         SearchListHtml_tmp = S.GetHtmlCode(S_PageUrl, "utf8", aspcookie, S_PageUrl)
         If SearchListHtml_tmp = "" Then
             SearchListHtml_tmp = S.GetPageCode(S_PageUrl, "utf8", HttpTimeout, chkUseProxy, txtProxyAddress, txtProxyPort, txtUserName, txtPassword, txtDomain, aspcookie)
             If SearchListHtml_tmp = "" Then
                 AddItem1("出错", " 采集不到网页内容，可能原因是MSXML运行组件没有安装，请访问以下链接下载：" & vbCrLf & "http://www.microsoft.com/zh-cn/download/details.aspx?id=15697" & vbCrLf & "，若已经安装好MSXML组件，请使用浏览器访问测试网址：" & S_PageUrl)
+                AddItem1("无法访问", "")
                 Exit Sub
             End If
         End If
@@ -765,9 +766,9 @@ Public Class FrmGet
         OpenWeb()  '==========
 
 
-        ' The next page is handled by a nested call. InfoID is not reset here, so the resume rule
-        ' at the top of the next call decides where that page starts.
+        ' The next page is handled by a nested call, and starts from its first item.
         PageID = PageID + 1  ' 开始采集下一页列表
+        InfoID = 0
         SearchList()
 
     End Sub  ' 采集列表页结束
@@ -920,8 +921,9 @@ Public Class FrmGet
             LinkManst = S.DELHtml(LinkManst).Trim
             LinkManst = Replace(LinkManst, "&amp;", "")
             LinkManst = Replace(LinkManst, "&nbsp;", "")
-            ' Honorific: any name containing "Mr" is tagged Mr, and everything else Ms. The tag
-            ' and all dots are then removed, so "Mr. X" leaves "X".
+            ' Honorific: "Mrs" counts as Ms. Any other name containing "Mr" is tagged Mr, and
+            ' everything else Ms. The tag and all dots are then removed, so "Mr. X" leaves "X".
+            LinkManst = Replace(LinkManst, "Mrs", "Ms")
             If InStr(LinkManst, "Mr") > 0 Then
                 Sext = "Mr"
             Else
@@ -1138,6 +1140,7 @@ Public Class FrmGet
             LinkManst = S.DELHtml(LinkManst).Trim
             LinkManst = Replace(LinkManst, "&amp;", "")
             LinkManst = Replace(LinkManst, "&nbsp;", "")
+            LinkManst = Replace(LinkManst, "Mrs", "Ms")
             If InStr(LinkManst, "Mr") > 0 Then
                 Sext = "Mr"
             Else
@@ -1339,8 +1342,8 @@ Public Class FrmGet
             ZuHtml = ZuHtml & Employeest & "||" & RegDateSt & "||" & MainMarkets & "||" & TurnOver & "||" & Corporation & "||" & t1 & "||" & t2 & "||" & t3 & "||" & t4
             ' Arguments bind by position. TurnOver lands in the ExportPercentage column, and
             ' TradeName_NO and TradeName_EN reach parameters that neither INSERT uses. Email is
-            ' never inserted.
-            SaveToDate(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4)
+            ' never inserted. A failed insert ends here, so the record is not counted.
+            If Not SaveToDate(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4) Then Exit Sub
 
             ' Both counters rise before the "保存" call, so the row index and the progress figure
             ' include this record. Resetting ErrNum marks a successful page chain.
@@ -1466,40 +1469,42 @@ Public Class FrmGet
     ''' <summary>
     ''' Inserts one record into DataList using positional "?" parameters, so the order of Values
     ''' must match the column list exactly. Nothing is written unless both registration flags are
-    ''' set.
+    ''' set. Returns False only when the insert fails.
     ''' </summary>
-    Private Sub SaveToDate(ByVal CompanyName As String, ByVal AlibabaID As String, ByVal MemberType As String, ByVal Province As String, ByVal City As String, ByVal LinkMan As String, ByVal Sex As String, ByVal Duty As String, ByVal Mobile As String, ByVal Phone As String, ByVal Fax As String, ByVal Address As String, ByVal PostCode As String, ByVal SiteUrl As String, ByVal Country As String, ByVal CompanyContext As String, ByVal Product As String, ByVal CompanyType As String, ByVal Employee As String, ByVal RegDate As String, ByVal Corporation As String, ByVal MostlyClient As String, ByVal Turnover As String, ByVal DealAddress As String, ByVal Brand As String, ByVal MainMarkets As String, ByVal ExportPercentage As String, ByVal GsBadgeYear As String, ByVal t1C As String, ByVal t2C As String, ByVal t3C As String, ByVal t4C As String)
+    Private Function SaveToDate(ByVal CompanyName As String, ByVal AlibabaID As String, ByVal MemberType As String, ByVal Province As String, ByVal City As String, ByVal LinkMan As String, ByVal Sex As String, ByVal Duty As String, ByVal Mobile As String, ByVal Phone As String, ByVal Fax As String, ByVal Address As String, ByVal PostCode As String, ByVal SiteUrl As String, ByVal Country As String, ByVal CompanyContext As String, ByVal Product As String, ByVal CompanyType As String, ByVal Employee As String, ByVal RegDate As String, ByVal Corporation As String, ByVal MostlyClient As String, ByVal Turnover As String, ByVal DealAddress As String, ByVal Brand As String, ByVal MainMarkets As String, ByVal ExportPercentage As String, ByVal GsBadgeYear As String, ByVal t1C As String, ByVal t2C As String, ByVal t3C As String, ByVal t4C As String) As Boolean
         Try
             If SoftRegTrue And DalvaBexTrue Then
-                Dim dbcon As New OleDbConnection(strConTask)
-                dbcon.Open()
-                Dim sqlstr As String
-                Dim Values() As String
-                If XML_IfGetCompanyInfo Then
-                    sqlstr = "INSERT INTO [DataList] (CompanyName,AlibabaID,MemberType,Province,City, LinkMan, Sex,Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl,Country,CompanyContext, Product, CompanyType, Employee,RegDate, Corporation,MainMarkets, ExportPercentage,GsBadgeYear,t1,t2,t3,t4) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                    Values = New String() {CompanyName, AlibabaID, MemberType, Province, City, LinkMan, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, Product, CompanyType, Employee, RegDate, Corporation, MainMarkets, ExportPercentage, GsBadgeYear, t1C, t2C, t3C, t4C}
-                Else
-                    sqlstr = "INSERT INTO [DataList] (CompanyName,AlibabaID,MemberType,Province,City, LinkMan, Sex,Duty, Mobile, Phone,Fax, Address, PostCode, SiteUrl,Country,GsBadgeYear) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                    Values = New String() {CompanyName, AlibabaID, MemberType, Province, City, LinkMan, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country, GsBadgeYear}
-                End If
-                Dim dbcmd As New OleDbCommand(sqlstr, dbcon)
-                For Each Value As String In Values
-                    ' Nothing becomes "", so no column receives a null.
-                    dbcmd.Parameters.AddWithValue("?", If(Value, ""))
-                Next
-                dbcmd.ExecuteNonQuery()
-                dbcmd.Dispose()
-                sqlstr = Nothing
-                dbcon.Close()
-                dbcon.Dispose()
+                Using dbcon As New OleDbConnection(strConTask)
+                    dbcon.Open()
+                    Dim sqlstr As String
+                    Dim Values() As String
+                    If XML_IfGetCompanyInfo Then
+                        sqlstr = "INSERT INTO [DataList] (CompanyName,AlibabaID,MemberType,Province,City, LinkMan, Sex,Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl,Country,CompanyContext, Product, CompanyType, Employee,RegDate, Corporation,MainMarkets, ExportPercentage,GsBadgeYear,t1,t2,t3,t4) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                        Values = New String() {CompanyName, AlibabaID, MemberType, Province, City, LinkMan, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, Product, CompanyType, Employee, RegDate, Corporation, MainMarkets, ExportPercentage, GsBadgeYear, t1C, t2C, t3C, t4C}
+                    Else
+                        sqlstr = "INSERT INTO [DataList] (CompanyName,AlibabaID,MemberType,Province,City, LinkMan, Sex,Duty, Mobile, Phone,Fax, Address, PostCode, SiteUrl,Country,GsBadgeYear) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                        Values = New String() {CompanyName, AlibabaID, MemberType, Province, City, LinkMan, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country, GsBadgeYear}
+                    End If
+                    Dim dbcmd As New OleDbCommand(sqlstr, dbcon)
+                    For Each Value As String In Values
+                        ' Nothing becomes "", so no column receives a null.
+                        dbcmd.Parameters.AddWithValue("?", If(Value, ""))
+                    Next
+                    dbcmd.ExecuteNonQuery()
+                    dbcmd.Dispose()
+                    sqlstr = Nothing
+                    dbcon.Close()
+                    dbcon.Dispose()
+                End Using
                 AddItem1("状态", " >> 数据保存 - 成功")
             Else
                 AddItem1("状态", " >> 试用版,不保存数据,请注册使用。")
             End If
+            SaveToDate = True
         Catch ex As Exception
             AddItem1("状态", " >> 数据保存 - 失败" & vbCrLf & ex.Message)
         End Try
-    End Sub
+    End Function
 
 
     ''' <summary>
@@ -1611,21 +1616,22 @@ Public Class FrmGet
     End Sub
 
     ''' <summary>
-    ''' Runs without its own error handling. Failures surface in the calling handler, whose On Error
-    ''' Resume Next swallows them.
+    ''' Runs without its own error handling, but closes its connection either way. Failures surface
+    ''' in the calling handler, whose On Error Resume Next swallows them.
     ''' </summary>
     Private Sub DelData(ByVal Str As String)
-        Dim dbcon As New OleDbConnection(strConTask)
-        dbcon.Open()
-        Dim sqlstr As String
-        sqlstr = "Delete from [DataList] where AlibabaID=?"
-        Dim dbcmd As New OleDbCommand(sqlstr, dbcon)
-        dbcmd.Parameters.AddWithValue("?", If(Str, ""))
-        dbcmd.ExecuteNonQuery()
-        dbcmd.Dispose()
-        sqlstr = Nothing
-        dbcon.Close()
-        dbcon.Dispose()
+        Using dbcon As New OleDbConnection(strConTask)
+            dbcon.Open()
+            Dim sqlstr As String
+            sqlstr = "Delete from [DataList] where AlibabaID=?"
+            Dim dbcmd As New OleDbCommand(sqlstr, dbcon)
+            dbcmd.Parameters.AddWithValue("?", If(Str, ""))
+            dbcmd.ExecuteNonQuery()
+            dbcmd.Dispose()
+            sqlstr = Nothing
+            dbcon.Close()
+            dbcon.Dispose()
+        End Using
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
