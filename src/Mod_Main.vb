@@ -53,18 +53,18 @@ Partial Module Mod_Main
 
     ''' <summary>
     ''' A module's Sub New runs once, before any member here is first used. Startup is called before
-    ''' old_acctor_mc, so the licensing library starts first.
+    ''' ReadConfig, so the licensing library starts first.
     ''' </summary>
     Sub New()
         dalvabexcom.Startup()
-        old_acctor_mc()
+        ReadConfig()
     End Sub
 
     ''' <summary>
     ''' Reads the settings file beside the program (Config.xml) into the globals named as its
     ''' elements.
     ''' </summary>
-    Private Sub old_acctor_mc()
+    Private Sub ReadConfig()
         UserConfig_FilePath = Application.StartupPath & "\Config.xml"
         SetupVer = Application.ProductVersion
         Dim xmldoc As New Xml.XmlDocument()
