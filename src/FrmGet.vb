@@ -499,10 +499,10 @@ Public Class FrmGet
             End If
             ' LossTime is "h:m:s". For example, "01:05:09" seeds h=1, m=5, sec=9, so the clock
             ' continues from the saved elapsed time.
-            Dim CompanyZoneStrArray As String() = Split(XML_LossTime, ":")
-            h = CompanyZoneStrArray(0)
-            m = CompanyZoneStrArray(1)
-            sec = CompanyZoneStrArray(2)
+            Dim LossTimeParts As String() = Split(XML_LossTime, ":")
+            h = LossTimeParts(0)
+            m = LossTimeParts(1)
+            sec = LossTimeParts(2)
 
             AddItem1("状态", Now & " 加载任务成功,请稍等......")
         Catch ex As Exception
