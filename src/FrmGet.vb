@@ -1343,7 +1343,7 @@ Public Class FrmGet
             ' Arguments bind by position. TurnOver lands in the ExportPercentage column, and
             ' TradeName_NO and TradeName_EN reach parameters that neither INSERT uses. Email is
             ' never inserted. A failed insert ends here, so the record is not counted.
-            If Not SaveToDate(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4) Then Exit Sub
+            If Not SaveToData(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4) Then Exit Sub
 
             ' Both counters rise before the "保存" call, so the row index and the progress figure
             ' include this record. Resetting ErrNum marks a successful page chain.
@@ -1471,7 +1471,7 @@ Public Class FrmGet
     ''' must match the column list exactly. Nothing is written unless both registration flags are
     ''' set. Returns False only when the insert fails.
     ''' </summary>
-    Private Function SaveToDate(ByVal CompanyName As String, ByVal AlibabaID As String, ByVal MemberType As String, ByVal Province As String, ByVal City As String, ByVal LinkMan As String, ByVal Sex As String, ByVal Duty As String, ByVal Mobile As String, ByVal Phone As String, ByVal Fax As String, ByVal Address As String, ByVal PostCode As String, ByVal SiteUrl As String, ByVal Country As String, ByVal CompanyContext As String, ByVal Product As String, ByVal CompanyType As String, ByVal Employee As String, ByVal RegDate As String, ByVal Corporation As String, ByVal MostlyClient As String, ByVal Turnover As String, ByVal DealAddress As String, ByVal Brand As String, ByVal MainMarkets As String, ByVal ExportPercentage As String, ByVal GsBadgeYear As String, ByVal t1C As String, ByVal t2C As String, ByVal t3C As String, ByVal t4C As String) As Boolean
+    Private Function SaveToData(ByVal CompanyName As String, ByVal AlibabaID As String, ByVal MemberType As String, ByVal Province As String, ByVal City As String, ByVal LinkMan As String, ByVal Sex As String, ByVal Duty As String, ByVal Mobile As String, ByVal Phone As String, ByVal Fax As String, ByVal Address As String, ByVal PostCode As String, ByVal SiteUrl As String, ByVal Country As String, ByVal CompanyContext As String, ByVal Product As String, ByVal CompanyType As String, ByVal Employee As String, ByVal RegDate As String, ByVal Corporation As String, ByVal MostlyClient As String, ByVal Turnover As String, ByVal DealAddress As String, ByVal Brand As String, ByVal MainMarkets As String, ByVal ExportPercentage As String, ByVal GsBadgeYear As String, ByVal t1C As String, ByVal t2C As String, ByVal t3C As String, ByVal t4C As String) As Boolean
         Try
             If SoftRegTrue And DalvaBexTrue Then
                 Using dbcon As New OleDbConnection(strConTask)
@@ -1500,7 +1500,7 @@ Public Class FrmGet
             Else
                 AddItem1("状态", " >> 试用版,不保存数据,请注册使用。")
             End If
-            SaveToDate = True
+            SaveToData = True
         Catch ex As Exception
             AddItem1("状态", " >> 数据保存 - 失败" & vbCrLf & ex.Message)
         End Try
