@@ -1307,31 +1307,31 @@ Public Class FrmGet
             Fax = DoPhone(Fax)
             Isptr = DoMobile(Isptr)
             Isptr = Replace(Isptr, "-", "")
-            Companyt = replaceStr(Companyt)
-            AlibabaID = replaceStr(AlibabaID)
-            MemberType = replaceStr(MemberType)
-            Province = replaceStr(Province)
-            City = replaceStr(City)
-            LinkManst = replaceStr(LinkManst)
-            Sext = replaceStr(Sext)
-            Isptr = replaceStr(Isptr)
-            Noptr = replaceStr(Noptr)
-            Fax = replaceStr(Fax)
-            Address = replaceStr(Address)
-            PostCode = replaceStr(PostCode)
-            SiteUrl = replaceStr(SiteUrl)
-            CompanyContext = replaceStr(CompanyContext)
-            ProductSt = replaceStr(ProductSt)
-            Employeest = replaceStr(Employeest)
-            RegDateSt = replaceStr(RegDateSt)
-            Corporation = replaceStr(Corporation)
-            MostlyClient = replaceStr(MostlyClient)
-            TradeName_NO = replaceStr(TradeName_NO)
-            TradeName_EN = replaceStr(TradeName_EN)
-            Brand = replaceStr(Brand)
-            Country = replaceStr(Country)
-            MainMarkets = replaceStr(MainMarkets)
-            TurnOver = replaceStr(TurnOver)
+            Companyt = TrimStr(Companyt)
+            AlibabaID = TrimStr(AlibabaID)
+            MemberType = TrimStr(MemberType)
+            Province = TrimStr(Province)
+            City = TrimStr(City)
+            LinkManst = TrimStr(LinkManst)
+            Sext = TrimStr(Sext)
+            Isptr = TrimStr(Isptr)
+            Noptr = TrimStr(Noptr)
+            Fax = TrimStr(Fax)
+            Address = TrimStr(Address)
+            PostCode = TrimStr(PostCode)
+            SiteUrl = TrimStr(SiteUrl)
+            CompanyContext = TrimStr(CompanyContext)
+            ProductSt = TrimStr(ProductSt)
+            Employeest = TrimStr(Employeest)
+            RegDateSt = TrimStr(RegDateSt)
+            Corporation = TrimStr(Corporation)
+            MostlyClient = TrimStr(MostlyClient)
+            TradeName_NO = TrimStr(TradeName_NO)
+            TradeName_EN = TrimStr(TradeName_EN)
+            Brand = TrimStr(Brand)
+            Country = TrimStr(Country)
+            MainMarkets = TrimStr(MainMarkets)
+            TurnOver = TrimStr(TurnOver)
 
             If SiteUrl = "http://" Then SiteUrl = ""
             ' Record layout, 29 fields: positions 0 to 15 are the contact fields, position 16 (the
@@ -1510,18 +1510,18 @@ Public Class FrmGet
     ''' <summary>
     ''' Returns the input trimmed, with "" passed straight back.
     ''' </summary>
-    Private Function replaceStr(ByVal Str As String)
+    Private Function TrimStr(ByVal Str As String)
         On Error Resume Next
         Dim ZiFu As String
 
         ZiFu = Str
         Select Case ZiFu
             Case ""
-                replaceStr = ZiFu
+                TrimStr = ZiFu
                 Exit Function
         End Select
         ZiFu = Str.Trim
-        replaceStr = ZiFu
+        TrimStr = ZiFu
     End Function
 
     ''' <summary>
