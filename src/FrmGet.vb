@@ -185,7 +185,7 @@ Public Class FrmGet
                 ' columns 1 to 29. Otherwise K1 = 16 stops at the Email column (17), which is the
                 ' last of the 18 base columns.
                 Dim Sstr() As String = Split(Str2, "||")
-                Dim K1, f1 As Integer
+                Dim K1 As Integer
                 If XML_IfGetCompanyInfo Then
                     K1 = UBound(Sstr)
                 Else
@@ -467,9 +467,6 @@ Public Class FrmGet
     Private Sub ReadXml(ByVal fileName As String)
         Try
             Dim xmldoc As XmlDocument
-            Dim xmlnode As XmlNode
-            Dim i As Integer
-            Dim SplitStr As String
             xmldoc = New XmlDocument()
             ' With no resolver, external references in the task file are not fetched while
             ' loading.
@@ -518,7 +515,6 @@ Public Class FrmGet
     Public Sub EditTaskXml(ByVal FinishNum_Str As String, ByVal Plan_str As String, ByVal LossTime_Str As String, ByVal PageNum_Str As String, ByVal InfoNum_str As String)
         Try
             Dim xmldoc As XmlDocument
-            Dim xmlnode As XmlNode
             xmldoc = New XmlDocument()
             xmldoc.XmlResolver = Nothing
             xmldoc.Load(TaskFilePath)
@@ -564,9 +560,7 @@ Public Class FrmGet
         End If
         ' A new task stores PageNum 0, which becomes page 1.
         If PageID < 1 Then PageID = 1
-        Dim CXTNamet As String
         Dim Companyt As String
-        Dim MemberTypeurl As String
         Dim SearchListHtml As String
         Dim SearchListHtml_tmp As String
         Dim SearchListArray() As String
@@ -786,33 +780,21 @@ Public Class FrmGet
         '================= 参数：AlibabaID 会员帐号 ========================
         If Not SearchTrue Then Exit Sub
         Dim LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country As String
-        Dim CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, ExportPercent, GsBadgeYear As String
-        Dim MainMarkets, TurnOver, Product, CompanyType, MostlyClient, LastUpdate, Brand As String
-        Dim Employee, RegDate, MainProduct, Corporation, TradeName_NO As String
-        Dim TradeName_EN, RegAddress, opAddress, RegCapital As String
+        Dim CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, GsBadgeYear As String
+        Dim MainMarkets, TurnOver, Product, CompanyType, MostlyClient, Brand As String
+        Dim Employee, RegDate, Corporation, TradeName_NO As String
+        Dim TradeName_EN As String
         Dim t1, t2, t3, t4 As String
         Dim ZuHtml As String
-        Dim SearchListHtml As String
         Dim SearchListHtml_tmp As String
-        Dim SearchListHtml_tmp2 As String
-        Dim SearchListHtmlArray() As String
-        Dim I As Integer
-        Dim CXTNamet As String
         Dim Companyt As String
-        Dim MemberTypeurl As String
-        Dim DZurlStat As Boolean
         Dim DZurl As String
         Dim S As New SumGetCls
         Dim ComPanyurl As String
         Dim ComP_sou As String
 
-        Dim CXT_LinkMan, CXT_Sex, CXT_Fulist, CXT_Duty, CXT_Isptr, CXT_Noptr, CXT_Fax, CXT_Address, CXT_PostCode, CXT_SiteUrl, CXT_Province, CXT_City As String
-        Dim PT_LinkMan, PT_Sex, PT_Fulist, PT_Duty, PT_Isptr, PT_Noptr, PT_Fax, PT_Address, PT_PostCode, PT_SiteUrl, PT_Province, PT_City As String
-        Dim B_LinkMan, B_Sex, B_Fulist, B_Duty, B_Isptr, B_Noptr, B_Fax, B_Address, B_PostCode, B_SiteUrl, B_Province, B_City, B_Country As String
-        Dim C_LinkMan, C_Sex, C_Fulist, C_Duty, C_Isptr, C_Noptr, C_Fax, C_Address, C_PostCode, C_SiteUrl, C_Province, C_City, C_Country As String
-        Dim CQXX As Integer
+        Dim CXT_Fulist As String
         Dim SearchInfo_Url As String
-        Dim CIDt As String = ""
 
         '===========取会员资料首页===============================
         If MemberType = "Gold Supplier" Then
