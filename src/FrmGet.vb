@@ -779,7 +779,7 @@ Public Class FrmGet
         '================= 采集列表页的会员联系信息 ============================
         '================= 参数：AlibabaID 会员帐号 ========================
         If Not SearchTrue Then Exit Sub
-        Dim LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country As String
+        Dim LinkManst, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country As String
         Dim CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, GsBadgeYear As String
         Dim MainMarkets, TurnOver, Product, CompanyType, MostlyClient, Brand As String
         Dim Employee, RegDate, Corporation, TradeName_NO As String
@@ -793,7 +793,7 @@ Public Class FrmGet
         Dim ComPanyurl As String
         Dim ComP_sou As String
 
-        Dim CXT_Fulist As String
+        Dim CXT_Duty As String
         Dim SearchInfo_Url As String
 
         '===========取会员资料首页===============================
@@ -854,10 +854,10 @@ Public Class FrmGet
         ' variable uninitialised. Profile fields stay empty when company info is off.
         Companyt = ""
         LinkManst = ""
-        Sext = ""
-        Fulist = ""
-        Isptr = ""
-        Noptr = ""
+        Sex = ""
+        Duty = ""
+        Mobile = ""
+        Phone = ""
         Fax = ""
         Address = ""
         PostCode = ""
@@ -907,40 +907,40 @@ Public Class FrmGet
             ' everything else Ms. The tag and all dots are then removed, so "Mr. X" leaves "X".
             LinkManst = Replace(LinkManst, "Mrs", "Ms")
             If InStr(LinkManst, "Mr") > 0 Then
-                Sext = "Mr"
+                Sex = "Mr"
             Else
-                Sext = "Ms"
+                Sex = "Ms"
             End If
-            LinkManst = Replace(LinkManst, Sext, "")
+            LinkManst = Replace(LinkManst, Sex, "")
             LinkManst = Replace(LinkManst, ".", "").Trim
 
             ' Job title and department are joined with "-", for example "Manager" and "Sales" give
             ' "Manager-Sales". Without a title only the department is kept.
-            Fulist = S.GetContent(SearchListHtml_tmp, "<dt>Job Title:</dt><dd>", "</dd>", 0)
-            If Fulist <> "" Then
-                Fulist = Fulist & "-" & S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
+            Duty = S.GetContent(SearchListHtml_tmp, "<dt>Job Title:</dt><dd>", "</dd>", 0)
+            If Duty <> "" Then
+                Duty = Duty & "-" & S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
             Else
-                Fulist = S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
+                Duty = S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
             End If
 
             ' Mobile, phone and fax come from the contact-info response first, then from the table
             ' layout, and last from URL-encoded account data. Asterisks are stripped from that
             ' last form.
-            Isptr = S.GetContent(content1, "accountMobileNo"":""", """", 0)
-            If Isptr = "" Then
-                Isptr = S.GetContent(SearchListHtml_tmp, "Mobile Phone:</th><td>", "</td>", 0)
+            Mobile = S.GetContent(content1, "accountMobileNo"":""", """", 0)
+            If Mobile = "" Then
+                Mobile = S.GetContent(SearchListHtml_tmp, "Mobile Phone:</th><td>", "</td>", 0)
             End If
-            If Isptr = "" Then
-                Isptr = S.GetContent(SearchListHtml_tmp, "accountMobileNo%22%3A%22", "%22%", 0)
-                Isptr = Replace(Isptr, "*", "")
+            If Mobile = "" Then
+                Mobile = S.GetContent(SearchListHtml_tmp, "accountMobileNo%22%3A%22", "%22%", 0)
+                Mobile = Replace(Mobile, "*", "")
             End If
-            Noptr = S.GetContent(content1, "accountPhone"":""", """", 0)
-            If Noptr = "" Then
-                Noptr = S.GetContent(SearchListHtml_tmp, "Telephone:</th><td>", "</td>", 0)
+            Phone = S.GetContent(content1, "accountPhone"":""", """", 0)
+            If Phone = "" Then
+                Phone = S.GetContent(SearchListHtml_tmp, "Telephone:</th><td>", "</td>", 0)
             End If
-            If Noptr = "" Then
-                Noptr = S.GetContent(SearchListHtml_tmp, "accountPhone%22%3A%22", "%22%", 0)
-                Noptr = Replace(Noptr, "*", "")
+            If Phone = "" Then
+                Phone = S.GetContent(SearchListHtml_tmp, "accountPhone%22%3A%22", "%22%", 0)
+                Phone = Replace(Phone, "*", "")
             End If
             Fax = S.GetContent(content1, "accountFax"":""", """", 0)
             If Fax = "" Then
@@ -1124,33 +1124,33 @@ Public Class FrmGet
             LinkManst = Replace(LinkManst, "&nbsp;", "")
             LinkManst = Replace(LinkManst, "Mrs", "Ms")
             If InStr(LinkManst, "Mr") > 0 Then
-                Sext = "Mr"
+                Sex = "Mr"
             Else
-                Sext = "Ms"
+                Sex = "Ms"
             End If
-            LinkManst = Replace(LinkManst, Sext, "")
+            LinkManst = Replace(LinkManst, Sex, "")
             LinkManst = Replace(LinkManst, ".", "").Trim
 
-            CXT_Fulist = S.GetContent(SearchListHtml_tmp, "<dt>Job Title:</dt><dd>", "</dd>", 0)
-            If CXT_Fulist <> "" Then
-                Fulist = CXT_Fulist & "-" & S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
+            CXT_Duty = S.GetContent(SearchListHtml_tmp, "<dt>Job Title:</dt><dd>", "</dd>", 0)
+            If CXT_Duty <> "" Then
+                Duty = CXT_Duty & "-" & S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
             Else
-                Fulist = S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
+                Duty = S.GetContent(SearchListHtml_tmp, "<dt>Department:</dt><dd>", "</dd>", 0)
             End If
 
-            Isptr = S.GetContent(content1, "accountMobileNo"":""", """", 0)
-            If Isptr = "" Then
-                Isptr = S.GetContent(SearchListHtml_tmp, "Mobile Phone:</th><td>", "</td>", 0)
+            Mobile = S.GetContent(content1, "accountMobileNo"":""", """", 0)
+            If Mobile = "" Then
+                Mobile = S.GetContent(SearchListHtml_tmp, "Mobile Phone:</th><td>", "</td>", 0)
             End If
-            If Isptr = "" Then
-                Isptr = S.GetContent(SearchListHtml_tmp, "accountMobileNo%22%3A%22", "%22%", 0)
+            If Mobile = "" Then
+                Mobile = S.GetContent(SearchListHtml_tmp, "accountMobileNo%22%3A%22", "%22%", 0)
             End If
-            Noptr = S.GetContent(content1, "accountPhone"":""", """", 0)
-            If Noptr = "" Then
-                Noptr = S.GetContent(SearchListHtml_tmp, "Telephone:</th><td>", "</td>", 0)
+            Phone = S.GetContent(content1, "accountPhone"":""", """", 0)
+            If Phone = "" Then
+                Phone = S.GetContent(SearchListHtml_tmp, "Telephone:</th><td>", "</td>", 0)
             End If
-            If Noptr = "" Then
-                Noptr = S.GetContent(SearchListHtml_tmp, "accountPhone%22%3A%22", "%22%", 0)
+            If Phone = "" Then
+                Phone = S.GetContent(SearchListHtml_tmp, "accountPhone%22%3A%22", "%22%", 0)
             End If
             Fax = S.GetContent(content1, "accountFax"":""", """", 0)
             If Fax = "" Then
@@ -1285,19 +1285,19 @@ Public Class FrmGet
             If (SiteUrl = "http://" Or SiteUrl = "") And Not T_IFDelAlibabaUrl Then SiteUrl = SearchInfo_Url
             ' Phone and fax go through DoPhone and mobile through DoMobile. Any dashes left in the
             ' mobile are then removed.
-            Noptr = DoPhone(Noptr)
+            Phone = DoPhone(Phone)
             Fax = DoPhone(Fax)
-            Isptr = DoMobile(Isptr)
-            Isptr = Replace(Isptr, "-", "")
+            Mobile = DoMobile(Mobile)
+            Mobile = Replace(Mobile, "-", "")
             Companyt = TrimStr(Companyt)
             AlibabaID = TrimStr(AlibabaID)
             MemberType = TrimStr(MemberType)
             Province = TrimStr(Province)
             City = TrimStr(City)
             LinkManst = TrimStr(LinkManst)
-            Sext = TrimStr(Sext)
-            Isptr = TrimStr(Isptr)
-            Noptr = TrimStr(Noptr)
+            Sex = TrimStr(Sex)
+            Mobile = TrimStr(Mobile)
+            Phone = TrimStr(Phone)
             Fax = TrimStr(Fax)
             Address = TrimStr(Address)
             PostCode = TrimStr(PostCode)
@@ -1319,13 +1319,13 @@ Public Class FrmGet
             ' Record layout, 29 fields: positions 0 to 15 are the contact fields, position 16 (the
             ' empty slot between "||||") is the Email column, and 17 to 28 are the profile fields.
             ' This order must match grid columns 1 to 29.
-            ZuHtml = Companyt & "||" & AlibabaID & "||" & MemberType & "||" & Province & "||" & City & "||" & LinkManst & "||" & Sext & "||" & Fulist & "||" & Isptr & "||" & Noptr & "||" & Fax & "||" & Replace(Address, "&#39;", "'") & "||"
+            ZuHtml = Companyt & "||" & AlibabaID & "||" & MemberType & "||" & Province & "||" & City & "||" & LinkManst & "||" & Sex & "||" & Duty & "||" & Mobile & "||" & Phone & "||" & Fax & "||" & Replace(Address, "&#39;", "'") & "||"
             ZuHtml = ZuHtml & PostCode & "||" & SiteUrl & "||" & Country & "||" & GsBadgeYear & "||||" & CompanyContext & "||" & ProductSt & "||" & CompanyTypest & "||"
             ZuHtml = ZuHtml & Employeest & "||" & RegDateSt & "||" & MainMarkets & "||" & TurnOver & "||" & Corporation & "||" & t1 & "||" & t2 & "||" & t3 & "||" & t4
             ' Arguments bind by position. TurnOver lands in the ExportPercentage column, and
             ' TradeName_NO and TradeName_EN reach parameters that neither INSERT uses. Email is
             ' never inserted. A failed insert ends here, so the record is not counted.
-            If Not SaveToData(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sext, Fulist, Isptr, Noptr, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4) Then Exit Sub
+            If Not SaveToData(Companyt, AlibabaID, MemberType, Province, City, LinkManst, Sex, Duty, Mobile, Phone, Fax, Address, PostCode, SiteUrl, Country, CompanyContext, ProductSt, CompanyTypest, Employeest, RegDateSt, Corporation, MostlyClient, TradeName_NO, TradeName_EN, Brand, MainMarkets, TurnOver, GsBadgeYear, t1, t2, t3, t4) Then Exit Sub
 
             ' Both counters rise before the "保存" call, so the row index and the progress figure
             ' include this record. Resetting ErrNum marks a successful page chain.
@@ -1420,7 +1420,7 @@ Public Class FrmGet
         ' Dashes become spaces so that the number splits into parts. Part 0 is dropped, and parts
         ' 1 and 2 are joined; any further parts are ignored.
         DoStr = Replace(DoStr, "-", " ")
-        Dim Noptr1 As String = ""
+        Dim Phone1 As String = ""
         Try
             Dim aryStr() As String = Split(DoStr, " ")
             Dim str1 As String = aryStr(1)
@@ -1431,21 +1431,21 @@ Public Class FrmGet
                 ' example, "86-571-12345678" gives "057112345678", and "86-010-12345678" gives
                 ' "01012345678".
                 If Len(str1) = 2 Or Len(str1) = 3 And str1 <> "010" And str1 <> "021" And str1 <> "022" And str1 <> "023" And str1 <> "024" And str1 <> "025" And str1 <> "026" And str1 <> "027" And str1 <> "028" And str1 <> "029" Then
-                    Noptr1 = "0" & str1 & str2
+                    Phone1 = "0" & str1 & str2
                 Else
-                    Noptr1 = str1 & str2
+                    Phone1 = str1 & str2
                 End If
             Else
                 ' If the third part is empty, for example because the input ended in a dash, the
                 ' result is "".
-                Noptr1 = ""
+                Phone1 = ""
             End If
         Catch ex As Exception
             ' Fewer than three parts raises an index error. The spaced text is then returned as it
             ' stands.
-            Noptr1 = DoStr
+            Phone1 = DoStr
         End Try
-        DoPhone = Noptr1
+        DoPhone = Phone1
     End Function
 
     ''' <summary>
